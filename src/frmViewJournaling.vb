@@ -84,7 +84,7 @@ Friend Class frmViewJournaling
         Exit Sub
 eventHandler: 
             Call YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, _
-                                vbOK, "JournalAllContacts.frmViewJournaling.Form_Load")
+                                vbOKOnly, "JournalAllContacts.frmViewJournaling.Form_Load")
 	End Sub
 	
 	Private Sub InitializeGrid(ByRef rowCount As Integer)
