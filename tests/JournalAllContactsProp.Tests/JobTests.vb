@@ -18,6 +18,10 @@ Public Class JobTests
         SaveSettings("FolderCount", "1", "FolderName1", "Contacts", "FolderEntryId1", "F-2", "FolderStoreId1", "S-1")
     End Sub
 
+    Private Shared Sub SaveViewFolder()
+        SaveSettings("ViewJournalFolderName", "Contacts", "ViewJournalFolderEntryId", "F-2", "ViewJournalFolderStoreId", "S-1")
+    End Sub
+
     <Fact>
     Public Sub OpenPage_ListsTheSavedFoldersAndIsNotDirty()
         SaveSettings("FolderCount", "2", "FolderName1", "Contacts", "FolderEntryId1", "F-2", "FolderStoreId1", "S-1",
@@ -126,7 +130,7 @@ Public Class JobTests
     <Fact>
     Public Sub ViewJournalingDialog_ListsTheSavedFoldersContacts_WithNoneSavedAsksForAFolder()
         Dim rows As String() = {}
-        SaveSettings("ViewJournalFolderName", "Contacts", "ViewJournalFolderEntryId", "F-2", "ViewJournalFolderStoreId", "S-1")
+        SaveViewFolder()
         Open()
 
         Answer(Sub(dialog As Form)
@@ -170,7 +174,7 @@ Public Class JobTests
     <Fact>
     Public Sub ViewJournalingDialog_ClickingACheckBox_SavesTheJournalFlagOnlyWhenItChanged()
         Dim unchangedFileTime As Date
-        SaveSettings("ViewJournalFolderName", "Contacts", "ViewJournalFolderEntryId", "F-2", "ViewJournalFolderStoreId", "S-1")
+        SaveViewFolder()
         Open()
 
         Answer(Sub(dialog As Form)
@@ -190,7 +194,7 @@ Public Class JobTests
     <Fact>
     Public Sub ViewJournalingDialog_ClickingAColumnHeader_SortsByThatColumn()
         Dim rows As String() = {}
-        SaveSettings("ViewJournalFolderName", "Contacts", "ViewJournalFolderEntryId", "F-2", "ViewJournalFolderStoreId", "S-1")
+        SaveViewFolder()
         Open()
 
         Answer(Sub(dialog As Form)
