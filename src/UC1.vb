@@ -456,6 +456,7 @@ ErrHandler:
 
             frmViewJournal.OutlookApplication = m_host.OutlookApplication
             frmViewJournal.ShowDialog()
+            frmViewJournal.Dispose()
         End If
 
     End Sub

@@ -150,6 +150,8 @@ eventHandler:
         
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 		lblLoading.Text = "Loading..."
+        cmdChooseFolder.Enabled = False
+        cmdExit.Enabled = False
         If Not m_folder Is Nothing Then
             If m_folder.DefaultItemType = Outlook.OlItemType.olContactItem Then
                 olItams = m_folder.Items
@@ -170,7 +172,7 @@ eventHandler:
                         ProgressBar1.Value = objCount
                         ProgressBar1.Refresh()
                         ' DoEvents lets the form repaint and handle input while a large folder is
-                        ' loading.
+                        ' loading; Choose Folder and Exit stay disabled until the grid is filled.
                         System.Windows.Forms.Application.DoEvents()
                         
                         If safeContact.Journal = True Then
@@ -224,10 +226,14 @@ eventHandler:
         lblLoading.Text = ""
         ProgressBar1.Value = ProgressBar1.Minimum
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        cmdChooseFolder.Enabled = True
+        cmdExit.Enabled = True
         Exit Sub
 eventHandler: 
         MsgBox("Error Occurred.  Reason: " & Err.Description)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        cmdChooseFolder.Enabled = True
+        cmdExit.Enabled = True
     End Sub
 	
     Private Sub grdContacts_ClickEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles grdContacts.Click

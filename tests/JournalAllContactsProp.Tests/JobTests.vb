@@ -130,16 +130,19 @@ Public Class JobTests
     <Fact>
     Public Sub ViewJournalingDialog_ListsTheSavedFoldersContacts_WithNoneSavedAsksForAFolder()
         Dim rows As String() = {}
+        Dim shown As Form = Nothing
         SaveViewFolder()
         Open()
 
         Answer(Sub(dialog As Form)
+                   shown = dialog
                    rows = GridRows(dialog)
                    PressLater(dialog, "Exit")
                End Sub)
         Press("cmdView")
         ' An Exchange address shows its display name.
         Assert.Equal({m_header, m_carl, m_anna}, rows)
+        Assert.True(shown.IsDisposed)
 
         DeleteSetting(ElnetoShared.CYSUtil.YSUtil_GetAppTitle(), "JournalAllContacts")
         Answer("Cancel")
@@ -169,6 +172,19 @@ Public Class JobTests
         Assert.Equal({m_header, "C-3|False|Gus|Hale|Hale Supplies||gus@hale.example"}, rows)
         Assert.Equal({"Other Contacts", "F-3", "S-1"},
                      {Setting("ViewJournalFolderName"), Setting("ViewJournalFolderEntryId"), Setting("ViewJournalFolderStoreId")})
+
+        ' Choose Folder pressed while the saved folder is loading opens no folder picker.
+        rows = {}
+        Host.BeginInvoke(New MethodInvoker(Sub()
+                                               CType(Application.OpenForms.Cast(Of Form)().Last().Controls("cmdChooseFolder"), Button).PerformClick()
+                                               Answer(Sub(dialog As Form)
+                                                          rows = GridRows(dialog)
+                                                          PressLater(dialog, "Exit")
+                                                      End Sub)
+                                           End Sub))
+        Press("cmdView")
+        Assert.Equal({m_header, "C-3|False|Gus|Hale|Hale Supplies||gus@hale.example"}, rows)
+        Assert.Empty(Messages)
     End Sub
 
     <Fact>
@@ -300,10 +316,14 @@ Public Class JobTests
 
     <Fact>
     Public Sub ViewJournalingDialog_ReportsAFolderItCantOpenAndOneWithoutContacts()
+        Dim buttons As String() = {}
         SaveSettings("ViewJournalFolderName", "Gone", "ViewJournalFolderEntryId", "F-99", "ViewJournalFolderStoreId", "S-1")
         Open()
 
-        Answer("OK")
+        Answer(Sub(box As Form)
+                   buttons = box.Controls.OfType(Of Button)().Select(Function(b) b.Text).ToArray()
+                   PressLater(box, "OK")
+               End Sub)
         Answer(Sub(dialog As Form) PressLater(dialog, "Choose Folder"))
         Answer("OK", "Inbox")
         Answer("OK")
@@ -311,6 +331,7 @@ Public Class JobTests
         Press("cmdView")
 
         Assert.StartsWith("Error occurred.  Reason: ", Messages(0))
+        Assert.Equal({"OK"}, buttons)
         Assert.Equal("Inbox does not contain contacts", Messages(1))
         Assert.Equal(2, Messages.Count)
     End Sub

@@ -156,11 +156,12 @@ Public MustInherit Class PageHarness
     End Function
 
     ''' <summary>
-    ''' Gives the newest open dialog the next answer and keeps a message box's text. A dialog with no answer left is closed and noted.
+    ''' Gives the newest open dialog the next answer, once none of its buttons is disabled (still
+    ''' loading), and keeps a message box's text. A dialog with no answer left is closed and noted.
     ''' </summary>
     Private Sub AnswerDialog(ByVal sender As Object, ByVal e As EventArgs)
         Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
-        If dialog Is Nothing OrElse dialog Is m_answered Then
+        If dialog Is Nothing OrElse dialog Is m_answered OrElse Descendants(dialog).OfType(Of Button)().Any(Function(b) Not b.Enabled) Then
             Return
         End If
         m_answered = dialog
