@@ -47,11 +47,4 @@ Public NotInheritable Class CYSUtil
         Return CStr(texts.Item(CStr(key)))
     End Function
 
-    ''' <summary>
-    ''' The Outlook type name of an item, such as "ContactItem" or "DistListItem".
-    ''' </summary>
-    Public Shared Function OutlookTypeName(ByVal item As Object) As String
-        Return TypeName(item)
-    End Function
-
 End Class

@@ -250,7 +250,7 @@ ErrHandler:
 
                                 ' A contacts folder can hold items other than contacts. Only
                                 ' ContactItem entries are changed and counted.
-                                If OutlookTypeName(vContact) = "ContactItem" Then
+                                If TypeName(vContact) = "ContactItem" Then
 
                                     lastLine = 11
 
@@ -386,7 +386,7 @@ ErrHandler:
                                 ProgressBar1.Refresh()
 
                                 vContact = .Item(j)
-                                If OutlookTypeName(vContact) = "ContactItem" Then
+                                If TypeName(vContact) = "ContactItem" Then
                                     lastLine = 11
 
                                     Dim theContact As Outlook.ContactItem

@@ -164,7 +164,7 @@ eventHandler:
                     obj = olItams.Item(objCount)
                     ' Only items whose type name is ContactItem get a row; other items are skipped
                     ' and do not move the progress bar.
-                    If OutlookTypeName(obj) = "ContactItem" Then
+                    If TypeName(obj) = "ContactItem" Then
                         contact = obj
                         safeContact = CreateObject("SSOutlook.SSSafeContactItem")
 						
