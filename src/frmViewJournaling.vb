@@ -63,7 +63,7 @@ Friend Class frmViewJournaling
 		
         ' Any failure here, such as a saved folder that can no longer be opened, shows the message
         ' and skips FillGrid.
-        On Error GoTo eventHandler
+        On Error GoTo ErrHandler
         
         entryId = GetSetting(YSUtil_GetAppTitle(), m_section, "ViewJournalFolderEntryId", "Not Found")
         storeId = GetSetting(YSUtil_GetAppTitle(), m_section, "ViewJournalFolderStoreId", "Not Found")
@@ -82,7 +82,7 @@ Friend Class frmViewJournaling
 		FillGrid()
 		
         Exit Sub
-eventHandler: 
+ErrHandler: 
             Call YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, _
                                 vbOKOnly, "JournalAllContacts.frmViewJournaling.Form_Load")
 	End Sub
@@ -141,12 +141,12 @@ eventHandler:
 
 		Dim objCount As Integer
 		Dim obj As Object
-		Dim olItams As Outlook.Items
+		Dim olItems As Outlook.Items
 		
 		Dim safeContact As Object
         Dim contact As Outlook.ContactItem
 		
-        On Error GoTo eventHandler
+        On Error GoTo ErrHandler
         
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 		lblLoading.Text = "Loading..."
@@ -154,14 +154,14 @@ eventHandler:
         cmdExit.Enabled = False
         If Not m_folder Is Nothing Then
             If m_folder.DefaultItemType = Outlook.OlItemType.olContactItem Then
-                olItams = m_folder.Items
+                olItems = m_folder.Items
                 grdContacts.Clear()
-                InitializeGrid((olItams.Count))
+                InitializeGrid(olItems.Count)
                 ProgressBar1.Minimum = 1
-                ProgressBar1.Maximum = olItams.Count
+                ProgressBar1.Maximum = olItems.Count
                 ' The Outlook Items collection is 1-based, so the loop runs from 1 to Count.
-                For objCount = 1 To olItams.Count
-                    obj = olItams.Item(objCount)
+                For objCount = 1 To olItems.Count
+                    obj = olItems.Item(objCount)
                     ' Only items whose type name is ContactItem get a row; other items are skipped
                     ' and do not move the progress bar.
                     If TypeName(obj) = "ContactItem" Then
@@ -229,7 +229,7 @@ eventHandler:
         cmdChooseFolder.Enabled = True
         cmdExit.Enabled = True
         Exit Sub
-eventHandler: 
+ErrHandler: 
         MsgBox("Error Occurred.  Reason: " & Err.Description)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         cmdChooseFolder.Enabled = True
@@ -244,7 +244,7 @@ eventHandler:
         Dim olNs As Outlook.NameSpace
         Dim contactItem As Outlook.ContactItem
         
-        On Error GoTo eventHandler
+        On Error GoTo ErrHandler
 
         ' Row 0 is the header row, so only data rows are handled.
         If grdContacts.RowSel > 0 Then
@@ -277,7 +277,7 @@ eventHandler:
             contactItem = Nothing
         End If
         Exit Sub
-eventHandler: 
+ErrHandler: 
         Call YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, _
                            vbOKOnly, "JournalAllContacts.frmViewJournaling.GridClick")
 	End Sub
