@@ -525,7 +525,7 @@ ErrHandler:
                 SaveSetting(YSUtil_GetAppTitle(), m_section, "FolderStoreId" & CStr(i), CStr(m_autoFolderList.Item(i).StoreId))
             Next i
         Else
-            SaveSetting(YSUtil_GetAppTitle(), m_section, "FolderCount", CStr(0))
+            SaveSetting(YSUtil_GetAppTitle(), m_section, "FolderCount", "0")
         End If
 
         m_isDirty = False
@@ -549,7 +549,6 @@ ErrHandler:
         lblFolderName.Visible = False
         ProgressBar1.Enabled = False
 
-        lastLine = 6
         lastLine = 8
         ' CInt raises an error if the stored count is not numeric, which sends control to the
         ' handler below.
